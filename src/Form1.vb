@@ -19,9 +19,9 @@ Public Class Form1
     Private gray_lvl As Byte = 128
 
     Structure cluster_data
-        Dim startX As Byte
-        Dim startY As Byte
-        Dim count As Byte
+        Dim startX As Integer
+        Dim startY As Integer
+        Dim count As Integer
     End Structure
 
     Public Sub New()
@@ -38,9 +38,11 @@ Public Class Form1
 
     Private Sub Form1_DragDrop(sender As Object, e As DragEventArgs) Handles MyBase.DragDrop
         If Not animating Then 'if currently it's animated the start wiil not happen
+            Dim previous As Image = img
             img = Image.FromFile(e.Data.GetData(DataFormats.FileDrop)(0).ToString) 'we load the only file
-            w = img.Clone().width
-            h = img.Clone().height
+            If previous IsNot Nothing Then previous.Dispose() 'release the previous file
+            w = img.Width
+            h = img.Height
             flo = New FrameDimension(img.FrameDimensionsList(0)) 'get the frame dimension
             frame_count = img.GetFrameCount(flo) 'get the frames
             If (frame_count = 1) Then
@@ -50,9 +52,8 @@ Public Class Form1
             Else
                 isAnimated = True
                 CheckBox1.Enabled = True
-                ' Only the first byte of the property value is kept, so the delay is limited to
-                ' 0-255.
-                delayTime = img.GetPropertyItem(20736).Value(0) 'get the delay between 2 frames
+                ' The property holds the delay in 1/100 s. It is kept in ms, at most 255 (one byte).
+                delayTime = Math.Min(BitConverter.ToInt32(img.GetPropertyItem(20736).Value, 0) * 10, 255) 'get the delay between 2 frames
             End If
             ' frame() adds w once per row, so the bar fills after frame_count*h rows.
             ProgressBar1.Maximum = (frame_count * w * h) 'max value
@@ -62,8 +63,8 @@ Public Class Form1
 
     Private Sub Form1_DragEnter(sender As Object, e As DragEventArgs) Handles MyBase.DragEnter
         ' The comparison is case-sensitive, so ".GIF" or ".BMP" is not accepted.
-        If System.IO.Path.GetExtension(e.Data.GetData(DataFormats.FileDrop)(0)) = ".gif" Or
-            System.IO.Path.GetExtension(e.Data.GetData(DataFormats.FileDrop)(0)) = ".bmp" Then
+        If e.Data.GetDataPresent(DataFormats.FileDrop) AndAlso (System.IO.Path.GetExtension(e.Data.GetData(DataFormats.FileDrop)(0)) = ".gif" Or
+            System.IO.Path.GetExtension(e.Data.GetData(DataFormats.FileDrop)(0)) = ".bmp") Then
             e.Effect = DragDropEffects.Copy
         End If
     End Sub
@@ -137,15 +138,14 @@ Public Class Form1
             update_prog(w)
             For x As Integer = 0 To w - 1
                 If gray(bmp.GetPixel(x, y)) Then
-                    g.DrawEllipse(New Pen(Color.Black, 1), x, y, 1, 1)
+                    g.DrawEllipse(Pens.Black, x, y, 1, 1)
                     If cl.count = 0 Then
                         ' white_count counts runs, not pixels. It goes up once when each run
                         ' starts.
                         white_count += 1
-                        ' startX, startY and count are Bytes, so x, y and run length must stay
-                        ' within 0-255. Otherwise CByte or the increment overflows.
-                        cl.startX = CByte(x)
-                        cl.startY = CByte(y)
+                        ' x and the run length go into the uint8_t array, which holds them only up to 255.
+                        cl.startX = x
+                        cl.startY = y
                     End If
                     cl.count += 1 'add how manny pixels contain the line
                 Else
@@ -177,7 +177,9 @@ Public Class Form1
         ' UI stays responsive between frames.
         Timer1.Enabled = False
         img.SelectActiveFrame(flo, current_frame) 'read from frame by frame
-        frame(New Bitmap(img))
+        Using bmp As New Bitmap(img)
+            frame(bmp)
+        End Using
         current_frame += 1
         If current_frame = frame_count Then
             stopAnimation()
