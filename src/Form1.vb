@@ -4,7 +4,7 @@ Imports System.Drawing.Imaging
 Public Class Form1
     Private isAnimated As Boolean 'we check if the picture has more than 1 frame if it's more than 1 then it's animate
     Private img As Image 'working image
-    Private flo As FrameDimension
+    Private frame_dimension As FrameDimension
     Private w, h As Integer 'width and height
     Private g As Graphics
     Private frame_count As Integer
@@ -43,8 +43,8 @@ Public Class Form1
             If previous IsNot Nothing Then previous.Dispose() 'release the previous file
             w = img.Width
             h = img.Height
-            flo = New FrameDimension(img.FrameDimensionsList(0)) 'get the frame dimension
-            frame_count = img.GetFrameCount(flo) 'get the frames
+            frame_dimension = New FrameDimension(img.FrameDimensionsList(0)) 'get the frame dimension
+            frame_count = img.GetFrameCount(frame_dimension) 'get the frames
             If (frame_count = 1) Then
                 isAnimated = False
                 CheckBox1.Enabled = False 'if delay is enabled it will mess the array
@@ -176,7 +176,7 @@ Public Class Form1
         ' The timer is off while a frame is encoded so a slow frame can't start another tick. The
         ' UI stays responsive between frames.
         Timer1.Enabled = False
-        img.SelectActiveFrame(flo, current_frame) 'read from frame by frame
+        img.SelectActiveFrame(frame_dimension, current_frame) 'read from frame by frame
         Using bmp As New Bitmap(img)
             frame(bmp)
         End Using
