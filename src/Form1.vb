@@ -53,7 +53,7 @@ Public Class Form1
                 isAnimated = True
                 CheckBox1.Enabled = True
                 ' The property holds the delay in 1/100 s. It is kept in ms, at most 255 (one byte).
-                delayTime = Math.Min(BitConverter.ToInt32(img.GetPropertyItem(20736).Value, 0) * 10, 255) 'get the delay between 2 frames
+                delayTime = Math.Min(BitConverter.ToInt32(img.GetPropertyItem(20736).Value, 0) * 10, Byte.MaxValue) 'get the delay between 2 frames
             End If
             ' frame() adds w once per row, so the bar fills after frame_count*h rows.
             ProgressBar1.Maximum = (frame_count * w * h) 'max value
